@@ -86,8 +86,8 @@ Public Class Form2
 
         ' Plays the first file of this drop, not the first entry of the playlist.
         Form1.filename = files(0).ToString
-        ' The player type comes only from the last three characters, and the comparisons are
-        ' case-sensitive. A name like "x.Mp3" matches no branch, so it is listed but nothing
+        ' The player type comes from the last three characters (four for mpeg), and the comparisons
+        ' are case-sensitive. A name like "x.Mp3" matches no branch, so it is listed but nothing
         ' plays.
         Dim string1 As String = Microsoft.VisualBasic.Right(Form1.filename, 3)
         ' Audio plays in the main window, so this window closes first. Close must come before the
@@ -194,6 +194,7 @@ Public Class Form2
             Form1.thevideo.Play()
 
             Form1.Refresh()
+            Form1.Timer1.Enabled = True
         ElseIf string1 = "mpg" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
@@ -226,7 +227,7 @@ Public Class Form2
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
             'mpeg
-        ElseIf string1 = "mpeg" Then
+        ElseIf Microsoft.VisualBasic.Right(Form1.filename, 4) = "mpeg" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -242,7 +243,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "MPEG" Then
+        ElseIf Microsoft.VisualBasic.Right(Form1.filename, 4) = "MPEG" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -539,7 +540,7 @@ Public Class Form2
     ''' <summary>
     ''' Volume keys step by 500 and stay within -5000..0. Space needs Form1.thevideo to be set.
     ''' </summary>
-    Private Sub TrackBar1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TrackBar1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TrackBar1.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.Close()
         ElseIf e.KeyCode = Keys.Add Then
