@@ -28,8 +28,8 @@ Public Class PlayerTests
     ''' </summary>
     Private Function Media(ByVal name As String) As String
         Dim file As String = Path.Combine(folder, name)
-        Dim source As String = If(name.EndsWith(".wav"), "anullsrc=r=8000:cl=mono", "color=s=32x32:r=25")
-        Dim info As New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i " & source & " -t 7.4 -f " & If(name.EndsWith(".wav"), "wav", "avi") & " """ & file & """")
+        Dim input As String = If(name.EndsWith(".wav"), "anullsrc=r=8000:cl=mono -t 7.4 -f wav", "color=s=32x32:r=25 -t 7.4 -f avi")
+        Dim info As New ProcessStartInfo("ffmpeg", "-v error -f lavfi -i " & input & " """ & file & """")
         info.UseShellExecute = False
         Using ffmpeg As Process = Process.Start(info)
             ffmpeg.WaitForExit()
