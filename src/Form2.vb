@@ -41,8 +41,7 @@ Public Class Form2
 
     ''' <summary>
     ''' Copies the main seek bar's range so a value on this bar means the same position on both
-    ''' bars. The range is copied only here; a later drop changes Form1.TrackBar1.Maximum but not
-    ''' this bar's maximum.
+    ''' bars. Each drop copies the maximum again, as it changes Form1.TrackBar1.Maximum.
     ''' </summary>
     Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         TrackBar1.Select()
@@ -160,12 +159,10 @@ Public Class Form2
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
-            ' This branch sets the owner to the whole form, while the other video branches set it
-            ' to Panel1.
             Form1.thevideo = New Microsoft.DirectX.AudioVideoPlayback.Video(Form1.filename)
             ' Owner is the control the video renders into. The player must exist before Owner,
             ' Duration or Audio can be used.
-            Form1.thevideo.Owner = Me
+            Form1.thevideo.Owner = Panel1
             ' The main seek bar's maximum comes from the video length in whole seconds, the same
             ' as the audio branches.
             Form1.TrackBar1.Maximum = Form1.thevideo.Duration
@@ -459,6 +456,7 @@ Public Class Form2
 
 
         End If
+        TrackBar1.Maximum = Form1.TrackBar1.Maximum
     End Sub
 
     ''' <summary>

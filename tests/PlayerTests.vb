@@ -97,7 +97,7 @@ Public Class PlayerTests
         Dim upper As String = Path.Combine(folder, "y.AVI")
         File.Copy(avi, upper)
         Drop(upper)
-        Assert.Same(Forms.Form2, Forms.Form1.thevideo.Owner)
+        Assert.Same(Forms.Form2.Panel1, Forms.Form1.thevideo.Owner)
 
         Forms.Form1.Timer1.Enabled = False
         Drop(avi)
@@ -193,6 +193,7 @@ Public Class PlayerTests
         Forms.Form1.Show()
         Drop(Media("x.avi"))
         Dim video As CYVILIX.Form2 = Forms.Form2
+        Assert.Equal(7, video.TrackBar1.Maximum)
         Mouse("OnMouseMove", 0, 10, video.Panel1.Height - 10)
         Assert.True(video.TrackBar1.Visible)
         Mouse("OnMouseMove", 0, 10, 10)
