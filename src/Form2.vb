@@ -56,7 +56,7 @@ Public Class Form2
     ''' only FileDrop data, so files is always a non-empty path array here.
     ''' </summary>
     Private Sub Panel1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragDrop
-        Dim null As Integer
+        Dim index As Integer
         Dim files() As String
 
         ' Assign the files to an array.
@@ -65,13 +65,13 @@ Public Class Form2
         ' The playlist already has entries, so the dropped paths are appended. Example: 3 existing
         ' paths and 2 dropped give an array of 5, with the new paths at indexes 3 and 4.
         If Form1.ListBox1.Items.Count <> 0 Then
-            null = Form1.filenames.Length
+            index = Form1.filenames.Length
             ' Array.Resize allocates a new array, so rebinding DataSource below hands the ListBox
             ' a new reference and the list shows the added rows.
             Array.Resize(Form1.filenames, Form1.filenames.Length + files.Length)
             For i As Integer = 0 To files.Length - 1
-                Form1.filenames(null) = files(i)
-                null = null + 1
+                Form1.filenames(index) = files(i)
+                index = index + 1
             Next
 
             Form1.ListBox1.DataSource = Form1.filenames
@@ -84,15 +84,15 @@ Public Class Form2
         End If
 
         ' Plays the first file of this drop, not the first entry of the playlist.
-        Form1.filename = files(0).ToString
+        Form1.filename = files(0)
         ' The player type comes from the last three characters (four for mpeg), and the comparisons
         ' are case-sensitive. A name like "x.Mp3" matches no branch, so it is listed but nothing
         ' plays.
-        Dim string1 As String = Microsoft.VisualBasic.Right(Form1.filename, 3)
+        Dim extension As String = Microsoft.VisualBasic.Right(Form1.filename, 3)
         ' Audio plays in the main window, so this window closes first. Close must come before the
         ' new Audio is created, because FormClosed disposes Form1.theaudio and would otherwise
         ' dispose the new player.
-        If string1 = "mp3" Then
+        If extension = "mp3" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -107,7 +107,7 @@ Public Class Form2
             Form1.TrackBar1.Maximum = Form1.theaudio.Duration
             Form1.Timer1.Enabled = True
 
-        ElseIf string1 = "MP3" Then
+        ElseIf extension = "MP3" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -123,7 +123,7 @@ Public Class Form2
             Form1.TrackBar1.Maximum = Form1.theaudio.Duration
             Form1.Timer1.Enabled = True
             'audio wav
-        ElseIf string1 = "wav" Then
+        ElseIf extension = "wav" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -138,7 +138,7 @@ Public Class Form2
             Form1.theaudio.Volume = Form1.hsVolume.Value
             Form1.TrackBar1.Maximum = Form1.theaudio.Duration
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "WAV" Then
+        ElseIf extension = "WAV" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -155,7 +155,7 @@ Public Class Form2
             Form1.Timer1.Enabled = True
 
             'video
-        ElseIf string1 = "AVI" Then
+        ElseIf extension = "AVI" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -176,7 +176,7 @@ Public Class Form2
             ' the DirectX volume scale, where 0 is full volume and lower values are quieter.
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "avi" Then
+        ElseIf extension = "avi" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -192,7 +192,7 @@ Public Class Form2
 
             Form1.Refresh()
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "mpg" Then
+        ElseIf extension = "mpg" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
             GC.Collect()
@@ -207,7 +207,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "MPG" Then
+        ElseIf extension = "MPG" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -257,7 +257,7 @@ Public Class Form2
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
             'wmv
-        ElseIf string1 = "WMV" Then
+        ElseIf extension = "WMV" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -273,7 +273,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "wmv" Then
+        ElseIf extension = "wmv" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -290,7 +290,7 @@ Public Class Form2
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
             'end wmv
-        ElseIf string1 = "DAT" Then
+        ElseIf extension = "DAT" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -306,7 +306,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "dat" Then
+        ElseIf extension = "dat" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -323,7 +323,7 @@ Public Class Form2
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
             'end dat
-        ElseIf string1 = "MP4" Then
+        ElseIf extension = "MP4" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -339,7 +339,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "mp4" Then
+        ElseIf extension = "mp4" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -355,7 +355,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "FLV" Then
+        ElseIf extension = "FLV" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -371,7 +371,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "flv" Then
+        ElseIf extension = "flv" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -387,7 +387,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "MKV" Then
+        ElseIf extension = "MKV" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -403,7 +403,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "mkv" Then
+        ElseIf extension = "mkv" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -419,7 +419,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "3GP" Then
+        ElseIf extension = "3GP" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
@@ -436,7 +436,7 @@ Public Class Form2
             Form1.Refresh()
             Form1.thevideo.Audio.Volume = Form1.hsVolume.Value
             Form1.Timer1.Enabled = True
-        ElseIf string1 = "3gp" Then
+        ElseIf extension = "3gp" Then
             If Not Form1.thevideo Is Nothing Then Form1.thevideo.Dispose()
             If Not Form1.theaudio Is Nothing Then Form1.theaudio.Dispose()
 
