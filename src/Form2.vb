@@ -570,7 +570,7 @@ Public Class Form2
     ''' Same toggle as the double click on the panel, also reached by the Alt+Enter shortcut. It
     ''' needs Form1.thevideo to be set.
     ''' </summary>
-    Private Sub ReturnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fsc.Click
+    Private Sub fsc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fsc.Click
         If Me.WindowState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Normal
             Me.fsc.Text = "FullScreen"
@@ -602,7 +602,7 @@ Public Class Form2
     ''' Seeks the video to the bar value in seconds and mirrors it to the main bar. The value must
     ''' lie within the main bar's range, or the second assignment throws.
     ''' </summary>
-    Private Sub TrackBar1_Scroll_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
+    Private Sub TrackBar1_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         Form1.thevideo.CurrentPosition = TrackBar1.Value
         Form1.TrackBar1.Value = TrackBar1.Value
 
